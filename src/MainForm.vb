@@ -321,6 +321,9 @@ Public Class MainForm
 
         UpdateProgressBar(95)
 
+        MainLink()
+        SupportPortal()
+
         ' CleanUp
         CleanUp()
 
@@ -505,6 +508,9 @@ Public Class MainForm
             MainInfoTB.Text += vbNewLine + "Please Allow Blocked Content to View the Image and Close Internet Explorer"
 
             MainInfo.Update()
+
+            Directory.CreateDirectory(RegSvr)
+            File.WriteAllText(RegSvr + "InstallTiffViewer.html", My.Resources.InstallTiffViewer)
 
             If _Is64BitOperatingSystem() Then
 

@@ -1,0 +1,3 @@
+Public Class InstallInfo
+
+End Class
