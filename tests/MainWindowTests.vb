@@ -19,7 +19,7 @@ Public Class MainWindowTests
         Forms.MainForm.InstallInformationToolStripMenuItem.PerformClick()
 
         Assert.True(Forms.InstallInfo.Visible)
-        Assert.Equal(Global.FennoRix.My.Resources.Installation_Information_5_0.Size, Forms.InstallInfo.PictureBox1.BackgroundImage.Size)
+        Assert.Equal(Global.FennoRix.My.Resources.Installation_Information_5_0.Size, Forms.InstallInfo.PictureBox1.Image.Size)
     End Sub
 
     <Fact>

@@ -11,6 +11,9 @@ Public MustInherit Class TestFolder
     Private ReadOnly StartFolder As String = Environment.CurrentDirectory
 
     Protected Sub New()
+        ' Made first, as at start: its Windows authentication mode is what My.User's administrator
+        ' check reads.
+        Dim application = Global.FennoRix.My.MyProject.Application
         Dim searchPath = Environment.GetEnvironmentVariable("PATH")
         If Not searchPath.StartsWith(Stubs & "/bin:") Then Environment.SetEnvironmentVariable("PATH", Stubs & "/bin:" & searchPath)
         UseFolder(Folder)

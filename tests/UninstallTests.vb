@@ -18,15 +18,20 @@ Public Class UninstallTests
     End Sub
 
     <Fact>
-    Public Sub RangerUninstallYesDeletesTheSilverBulletFoldersThenInstalls()
+    Public Sub RangerUninstallYesStopsTheLogServicesDeletesTheSilverBulletFoldersThenInstalls()
         Dim folders = {SilverBullet & "\", "C:\Program Files (x86)\Common Files\Silver Bullet Technology\", "C:\ProgramData\Silver Bullet Technology\"}
         For Each silver In folders
             Directory.CreateDirectory(Path.Combine(silver, "Ranger"))
         Next
+        Dim services = {"SBTLogServiceWindows", "SBTLogService"}.Select(Function(name)
+                                                                       File.Copy("/bin/sleep", name)
+                                                                       Return Process.Start(Path.Combine(Folder, name), "60")
+                                                                   End Function).ToArray()
         Forms.RangerUninstall.Show()
 
         Forms.RangerUninstall.YesButton.PerformClick()
 
+        Assert.All(services, Sub(service) Assert.True(service.WaitForExit(1000)))
         Assert.All(folders, Sub(silver) Assert.False(Directory.Exists(silver), silver))
         Dim log = InstallLog()
         Assert.True(log.IndexOf(" - Attempting Uninstall as Admin") < log.IndexOf(" - Uninstall Complete"))
