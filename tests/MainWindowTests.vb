@@ -58,10 +58,10 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub CheckReportsAnInstallLogThatCannotBeWrittenInTheErrorLog()
-        Directory.CreateDirectory("C:\ProgramData\Quarevo\Quarevo_" & DateTime.Now.ToString("yyyyMMdd") & "_InstallLog.txt")
+        Directory.CreateDirectory(LogPath("InstallLog"))
 
         MainForm._AddToLog("UnPack Complete")
-        Assert.False(File.Exists("C:\ProgramData\Quarevo\Quarevo_" & DateTime.Now.ToString("yyyyMMdd") & "_ErrorLog.txt"))
+        Assert.False(File.Exists(LogPath("ErrorLog")))
 
         MainForm._AddToLog("CHECK")
         Assert.Contains(" - Cannot Write to Install Log - Error", ErrorLog())

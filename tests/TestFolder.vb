@@ -70,12 +70,17 @@ Public MustInherit Class TestFolder
         Return If(File.Exists("stub-calls.log"), File.ReadAllLines("stub-calls.log"), New String() {})
     End Function
 
+    ''' <summary>Today's log of that kind ("InstallLog" or "ErrorLog"), as MainForm names it.</summary>
+    Protected Shared Function LogPath(kind As String) As String
+        Return "C:\ProgramData\Quarevo\Quarevo_" & DateTime.Now.ToString("yyyyMMdd") & "_" & kind & ".txt"
+    End Function
+
     Protected Shared Function InstallLog() As String
-        Return File.ReadAllText("C:\ProgramData\Quarevo\Quarevo_" & DateTime.Now.ToString("yyyyMMdd") & "_InstallLog.txt")
+        Return File.ReadAllText(LogPath("InstallLog"))
     End Function
 
     Protected Shared Function ErrorLog() As String
-        Return File.ReadAllText("C:\ProgramData\Quarevo\Quarevo_" & DateTime.Now.ToString("yyyyMMdd") & "_ErrorLog.txt")
+        Return File.ReadAllText(LogPath("ErrorLog"))
     End Function
 
     Protected Shared Function Count(text As String, part As String) As Integer
