@@ -149,7 +149,8 @@ Public Class UninstScripts
             Dim RangerLocal As String
             RangerLocal = Uninst._RangerLocal
             ' If both uninstallers exist, the uninst_CR-135i_CR-190i.exe path is the one used,
-            ' because it is assigned last.
+            ' because it is assigned last. If neither exists, none is started.
+            rUninst.StartInfo.FileName = ""
             If My.Computer.FileSystem.FileExists(RangerLocal & "Ranger\Scanner Plug-ins\Canon-CR135iCR190i\Uninstaller.exe") Then
                 rUninst.StartInfo.FileName = RangerLocal & "Ranger\Scanner Plug-ins\Canon-CR135iCR190i\Uninstaller.exe"
             End If
@@ -162,10 +163,12 @@ Public Class UninstScripts
             rUninst.StartInfo.RedirectStandardOutput = False
             rUninst.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             rUninst.StartInfo.CreateNoWindow = True
-            rUninst.Start()
-            rUninst.WaitForExit()
+            If rUninst.StartInfo.FileName <> "" Then
+                rUninst.Start()
+                rUninst.WaitForExit()
+            End If
             ' UseShellExecute is left at its .NET Framework default of True for this process,
-            ' unlike the one above.
+            ' unlike the one above. It is started only when it exists.
             rUninst2.StartInfo.FileName = RangerLocal & "Ranger\Ranger Uninstall.exe"
             rUninst2.StartInfo.Arguments = "/S"
             rUninst2.StartInfo.Verb = "runas"
@@ -173,8 +176,10 @@ Public Class UninstScripts
             rUninst2.StartInfo.RedirectStandardOutput = False
             rUninst2.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             rUninst2.StartInfo.CreateNoWindow = True
-            rUninst2.Start()
-            rUninst2.WaitForExit()
+            If My.Computer.FileSystem.FileExists(rUninst2.StartInfo.FileName) Then
+                rUninst2.Start()
+                rUninst2.WaitForExit()
+            End If
             MainForm._AddToLog("CR190 uninstallation complete")
 
             ' This repeats the cleanup in Other inline. Install is reached only if both deletes
@@ -223,7 +228,7 @@ Public Class UninstScripts
             Dim RangerLocal As String
             RangerLocal = Uninst._RangerLocal
             ' Inno-style unins000.exe is run only when the Edge folder exists. The folder is then
-            ' deleted whether or not the uninstaller removed it.
+            ' deleted if the uninstaller left it.
             If My.Computer.FileSystem.DirectoryExists("C:\SmartSource Edge\") Then
                 Dim rUninst2 As New Process
                 rUninst2.StartInfo.FileName = "C:\SmartSource Edge\unins000.exe"
@@ -236,7 +241,9 @@ Public Class UninstScripts
                 rUninst2.StartInfo.CreateNoWindow = True
                 rUninst2.Start()
                 rUninst2.WaitForExit()
-                IO.Directory.Delete("C:\SmartSource Edge\", True)
+                If My.Computer.FileSystem.DirectoryExists("C:\SmartSource Edge\") Then
+                    IO.Directory.Delete("C:\SmartSource Edge\", True)
+                End If
             End If
 
             If My.Computer.FileSystem.FileExists(RangerLocal & "Ranger\Scanner Plug-ins\SS_Edge\Uninstaller.exe") Then
@@ -293,7 +300,7 @@ Public Class UninstScripts
                 rUninst.WaitForExit()
             End If
             ' This checks for the Ranger folder, not for the uninstaller file inside it. Other
-            ' runs only when the folder exists.
+            ' runs only when the folder exists; Ranger Uninstall.exe only when it exists.
             If My.Computer.FileSystem.DirectoryExists(RangerLocal & "Ranger\") Then
                 Dim rUninst2 As New Process
                 rUninst2.StartInfo.FileName = RangerLocal & "Ranger\Ranger Uninstall.exe"
@@ -304,8 +311,10 @@ Public Class UninstScripts
                 rUninst2.StartInfo.RedirectStandardOutput = False
                 rUninst2.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                 rUninst2.StartInfo.CreateNoWindow = True
-                rUninst2.Start()
-                rUninst2.WaitForExit()
+                If My.Computer.FileSystem.FileExists(rUninst2.StartInfo.FileName) Then
+                    rUninst2.Start()
+                    rUninst2.WaitForExit()
+                End If
                 Other()
             End If
         Catch
@@ -332,8 +341,10 @@ Public Class UninstScripts
                 rUninst2.Start()
                 rUninst2.WaitForExit()
                 ' Windows paths are case-insensitive, so "TellerSCan" names the same folder as the
-                ' "TellerScan" checked above.
-                My.Computer.FileSystem.DeleteDirectory("C:\Program Files\TellerSCan\", FileIO.DeleteDirectoryOption.DeleteAllContents)
+                ' "TellerScan" checked above. The uninstaller may already have removed it.
+                If My.Computer.FileSystem.DirectoryExists("C:\Program Files\TellerSCan\") Then
+                    My.Computer.FileSystem.DeleteDirectory("C:\Program Files\TellerSCan\", FileIO.DeleteDirectoryOption.DeleteAllContents)
+                End If
             End If
             If My.Computer.FileSystem.FileExists(RangerLocal & "Ranger\Scanner Plug-ins\DigitalCheck-TSSeries\Uninstaller.exe") Then
                 rUninst.StartInfo.FileName = RangerLocal & "Ranger\Scanner Plug-ins\DigitalCheck-TSSeries\Uninstaller.exe"

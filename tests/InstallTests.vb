@@ -10,6 +10,7 @@ Public Class InstallTests
             Registry.CurrentUser.DeleteSubKeyTree(InternetSettings & key, False)
         Next
         Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Microsoft\Ole", False)
+        Registry.LocalMachine.DeleteSubKeyTree("SYSTEM\CurrentControlSet\Services\USB", False)
         Dim main = Forms.MainForm
         main.Show()
 
@@ -34,9 +35,11 @@ Public Class InstallTests
 
         Assert.Equal(2, Registry.GetValue("HKEY_CURRENT_USER\" & InternetSettings & "ZoneMap\Domains\depositcapture.example", "*", Nothing))
         Assert.Equal("10.206.*.*", Registry.GetValue("HKEY_CURRENT_USER\" & InternetSettings & "ZoneMap\Ranges\Range99", ":Range", Nothing))
+        Assert.Equal(1, Registry.GetValue("HKEY_CURRENT_USER\" & InternetSettings & "ZoneMap\Ranges\Range99", "*", Nothing))
         Assert.Equal(3, Registry.GetValue("HKEY_CURRENT_USER\" & InternetSettings & "Zones\2", "2702", Nothing))
         Assert.Equal(0, Registry.GetValue("HKEY_CURRENT_USER\" & InternetSettings & "Zones\2", "1001", Nothing))
         Assert.Equal(2, Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Microsoft\Ole", "LegacyImpersonationLevel", Nothing))
+        Assert.Equal(1, Registry.GetValue("HKEY_LOCAL_MACHINE\SYSTEM\CurrentControlSet\Services\USB", "DisableSelectiveSuspend", Nothing))
 
         Dim log = InstallLog()
         For Each line In {"UnPack Complete", "Alternatiff Installation Complete", "Registered the ActiveX control ocx file for Deposit Review/CheckDepositEnabler",

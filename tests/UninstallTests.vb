@@ -81,6 +81,15 @@ Public Class UninstallTests
                           Lay(Ranger & "Ranger Uninstall.exe")
                           UninstScripts._Edge()
                       End Sub},
+            {"_Edge, whose uninstaller removes its folder", Sub()
+                                                              Directory.CreateDirectory("C:\SmartSource Edge\")
+                                                              Lay("C:\SmartSource Edge\unins000.exe")
+                                                              For Each name In {"C:\SmartSource Edge\unins000.exe", "C:/SmartSource Edge/unins000.exe"}
+                                                                  File.WriteAllText(name, "#!/bin/sh" & vbLf & "rm -r 'C:\SmartSource Edge\'" & vbLf & ". '" & StandIn & "'" & vbLf)
+                                                              Next
+                                                              Lay(Ranger & "Ranger Uninstall.exe")
+                                                              UninstScripts._Edge()
+                                                          End Sub},
             {"_Micro", Sub()
                            Directory.CreateDirectory(Ranger)
                            Lay(Ranger & "Scanner Plug-ins\Unisys-SmartSourceMicroEX\Uninstaller.exe")
@@ -88,6 +97,7 @@ Public Class UninstallTests
                            UninstScripts._Micro()
                        End Sub},
             {"_TSCX30", Sub()
+                            Lay("C:\Program Files\TellerScan\Drivers\unins000.exe") ' its uninstaller has removed its folder
                             Lay(Ranger & "Scanner Plug-ins\DigitalCheck-TSSeries\Uninstaller.exe")
                             File.WriteAllText(Ranger & "Ranger Uninstall.exe", "")
                             LayAtRoot(Ranger & "Ranger Uninstall.exe")
@@ -124,8 +134,9 @@ Public Class UninstallTests
             {"_CR5080", {"Scanner Plug-ins\Canon-CR50CR80\Uninstaller.exe /S"}}, ' the shared rUninst keeps _CR2555's "/S"
             {"_CR180", {"uninst_CR-180II.exe /S"}},
             {"_Edge", {"C:\SmartSource Edge\unins000.exe /S", "Scanner Plug-ins\SS_Edge\Uninstaller.exe /S", "Ranger Uninstall.exe /S"}},
+            {"_Edge, whose uninstaller removes its folder", {"C:\SmartSource Edge\unins000.exe /S", "Ranger Uninstall.exe /S"}},
             {"_Micro", {"Scanner Plug-ins\Unisys-SmartSourceMicroEX\Uninstaller.exe /S", "Ranger Uninstall.exe /S"}},
-            {"_TSCX30", {"Scanner Plug-ins\DigitalCheck-TSSeries\Uninstaller.exe /S", "/Program Files (x86)/Silver Bullet Technology/Ranger/Ranger Uninstall.exe /S"}},
+            {"_TSCX30", {"C:\Program Files\TellerScan\Drivers\unins000.exe /S", "Scanner Plug-ins\DigitalCheck-TSSeries\Uninstaller.exe /S", "/Program Files (x86)/Silver Bullet Technology/Ranger/Ranger Uninstall.exe /S"}},
             {"_Epson", {"Scanner Plug-ins\Epson-CaptureOne\Uninstaller.exe /S", "Ranger Uninstall.exe /S"}},
             {"_RDM", {"Scanner Plug-ins\RDMScanner\Uninstaller.exe /S", "Ranger Uninstall.exe /S"}},
             {"_Excella", {"uninst_Excella.exe /S"}},
