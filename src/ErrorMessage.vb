@@ -1,9 +1,6 @@
-Imports FennoRix.Globals
-
-Imports System
 Public Class ErrorMessage
 
-   Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+   Private Sub ErrorMessage_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
 
    End Sub
 
