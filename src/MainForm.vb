@@ -87,7 +87,6 @@ Public Class MainForm
 
     Private Sub MainForm_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
-        Dim OSVersion As String = System.Environment.OSVersion.ToString()
         Dim OSNum As System.Version = System.Environment.OSVersion.Version
 
         With ProgressBar1
@@ -443,8 +442,8 @@ Public Class MainForm
     Public Sub ATiff()
 
         Dim ProgPath As String = Nothing
-        Dim ProgDataPath As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
-        Dim RegSvr = ProgDataPath + "" + "\Quarevo\Alternatiff\"
+        Dim AppDataPath As String = System.Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
+        Dim ViewerPath = AppDataPath + "\Quarevo\Alternatiff\"
 
         Try
 
@@ -509,17 +508,17 @@ Public Class MainForm
 
             MainInfo.Update()
 
-            Directory.CreateDirectory(RegSvr)
-            File.WriteAllText(RegSvr + "InstallTiffViewer.html", My.Resources.InstallTiffViewer)
+            Directory.CreateDirectory(ViewerPath)
+            File.WriteAllText(ViewerPath + "InstallTiffViewer.html", My.Resources.InstallTiffViewer)
 
             If _Is64BitOperatingSystem() Then
 
-                Process.Start("C:\Program Files (x86)\Internet Explorer\iexplore.exe", ProgDataPath + "\Quarevo\Alternatiff\InstallTiffViewer.html").WaitForExit()
+                Process.Start("C:\Program Files (x86)\Internet Explorer\iexplore.exe", AppDataPath + "\Quarevo\Alternatiff\InstallTiffViewer.html").WaitForExit()
 
             End If
 
             If _Is64BitOperatingSystem() = False Then
-                Process.Start("C:\Program Files\Internet Explorer\iexplore.exe", ProgDataPath + "\Quarevo\Alternatiff\InstallTiffViewer.html").WaitForExit()
+                Process.Start("C:\Program Files\Internet Explorer\iexplore.exe", AppDataPath + "\Quarevo\Alternatiff\InstallTiffViewer.html").WaitForExit()
 
             End If
 
