@@ -24,17 +24,17 @@ Public Class UninstScripts
             ' message, and the Panini folder below is left in place.
             IO.Directory.Delete(RangerLocal, True)
 
-            Dim Copy2Dir As String
+            Dim PaniniFolder As String
             ' On 64-bit Windows, 32-bit packages are installed under Program Files (x86).
             If MainForm._Is64BitOperatingSystem() Then
-                Copy2Dir = "C:\Program Files (x86)\Panini\"
+                PaniniFolder = "C:\Program Files (x86)\Panini\"
             Else
-                Copy2Dir = "C:\Program Files\Panini\"
+                PaniniFolder = "C:\Program Files\Panini\"
             End If
 
             ' Unlike most other methods, this one never calls Other or Install.
-            If My.Computer.FileSystem.DirectoryExists(Copy2Dir) Then
-                IO.Directory.Delete(Copy2Dir, True)
+            If My.Computer.FileSystem.DirectoryExists(PaniniFolder) Then
+                IO.Directory.Delete(PaniniFolder, True)
             End If
 
         Catch ex As Exception
@@ -423,7 +423,7 @@ Public Class UninstScripts
 
     Public Shared Sub _RDM()
         Try
-            Dim CheckImaging As String = Nothing
+            Dim RDMFolder As String = Nothing
             Uninst.Close()
             MainForm._AddToLog("Uninstalling RDM EC7000 and UEC7000 drivers")
             Dim RangerLoc As String
@@ -432,17 +432,16 @@ Public Class UninstScripts
             ' The RDM folder location depends on the bitness of Windows, as in _Panini.
             If MainForm._Is64BitOperatingSystem() Then
                 UNWISELOC = "C:\Program Files (x86)\RDM CORPORATION\CHECK IMAGING\Utils\UNWISE.exe"
-                CheckImaging = "C:\Program Files (x86)\RDM CORPORATION\"
+                RDMFolder = "C:\Program Files (x86)\RDM CORPORATION\"
             Else
                 UNWISELOC = "C:\Program Files\RDM CORPORATION\CHECK IMAGING\Utils\UNWISE.exe"
-                CheckImaging = "C:\Program Files\RDM CORPORATION\"
+                RDMFolder = "C:\Program Files\RDM CORPORATION\"
             End If
             ' UNWISE.exe serves only as a marker that the RDM package is installed. The whole RDM
             ' CORPORATION folder is then deleted directly, not just CHECK IMAGING.
             If My.Computer.FileSystem.FileExists(UNWISELOC) Then
                 MainForm._AddToLog("Uninstalling RDM driver components.")
-                Dim rUninstRDM As New Process
-                IO.Directory.Delete(CheckImaging, True)
+                IO.Directory.Delete(RDMFolder, True)
             End If
 
             If My.Computer.FileSystem.FileExists(RangerLoc & "Ranger\Scanner Plug-ins\RDMScanner\Uninstaller.exe") Then
