@@ -9,20 +9,20 @@ Public Class RangerUninstall
         Try
             ' Without admin rights nothing is stopped or deleted; the install still goes ahead.
             If My.User.IsInRole(ApplicationServices.BuiltInRole.Administrator) = True Then
-                Dim up As System.Diagnostics.Process
+                Dim RunningProcess As System.Diagnostics.Process
                 MainForm._AddToLog("Attempting Uninstall as Admin")
                 MainForm.StatusLabel.Text = "Uninstalling Ranger Drivers. Please Wait..."
                 MainForm.StatusLabel.Update()
-                For Each up In System.Diagnostics.Process.GetProcesses()
-                    If up.ProcessName = "SBTLogServiceWindows" Then
-                        up.Kill()
+                For Each RunningProcess In System.Diagnostics.Process.GetProcesses()
+                    If RunningProcess.ProcessName = "SBTLogServiceWindows" Then
+                        RunningProcess.Kill()
                         ' Process.Kill returns before the process has exited, so the wait gives it
                         ' time to release any files it holds open before the folders are deleted
                         ' below.
                         Thread.Sleep(5000)
                     End If
-                    If up.ProcessName = "SBTLogService" Then
-                        up.Kill()
+                    If RunningProcess.ProcessName = "SBTLogService" Then
+                        RunningProcess.Kill()
                         Thread.Sleep(5000)
                     End If
                 Next
@@ -145,13 +145,10 @@ Public Class RangerUninstall
         End Try
     End Sub
 
-    ''' <summary>
-    ''' This parameter hides the shared field of the same name; the value passed in is used.
-    ''' </summary>
-    Private Sub Epson_VersionInfoDLL_ErrorFix(ByVal _ProgramFiles As String)
+    Private Sub Epson_VersionInfoDLL_ErrorFix(ByVal ProgramFiles As String)
         Dim file As System.IO.FileInfo
         Try
-            Dim VersionInfoPath As String = _ProgramFiles & "EPSON\BankDriver\TM-S1000\bin\VersionInfo.dll"
+            Dim VersionInfoPath As String = ProgramFiles & "EPSON\BankDriver\TM-S1000\bin\VersionInfo.dll"
             If System.IO.File.Exists(VersionInfoPath) Then
                 file = New System.IO.FileInfo(VersionInfoPath)
                 ' Clears only the ReadOnly flag and keeps the other attributes, so the recursive
